@@ -54,7 +54,7 @@ Partial Class TranslitRibbon
     Friend WithEvents ButtonToLat As Microsoft.Office.Tools.Ribbon.RibbonButton
 End Class
 
-Partial Friend NotInheritable Class ThisRibbonCollection
+Friend NotInheritable Class ThisRibbonCollection
     Inherits Microsoft.Office.Tools.Ribbon.RibbonCollectionBase
 
     <System.Diagnostics.DebuggerNonUserCode()> _
