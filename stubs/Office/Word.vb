@@ -77,8 +77,8 @@ Namespace Microsoft.Office.Interop.Word
         End Sub
 
         ''' <summary>
-        ''' Replaces length characters at start with newText. As in Word, every range, the selection
-        ''' and every revision keep covering the same text afterwards.
+        ''' Replaces length characters at start with newText. As in Word, every range (the selection
+        ''' and the revisions' ranges among them) keeps covering the same text afterwards.
         ''' </summary>
         Friend Sub Edit(start As Integer, length As Integer, newText As String, Optional record As Boolean = True)
             If record Then undoRecord.Push(Tuple.Create(start, documentText.Substring(start, length), newText))
@@ -89,11 +89,8 @@ Namespace Microsoft.Office.Interop.Word
                 Dim r As Range = Nothing
                 If w.TryGetTarget(r) Then r.Shift(start, length, delta)
             Next
-            For Each rev In revisionList
-                rev.Shift(start, length, delta)
-            Next
-            revisionList.RemoveAll(Function(rev) rev.Start >= rev.End)
-            If TrackRevisions AndAlso newText.Length > 0 Then revisionList.Add(New Revision(start, start + newText.Length))
+            revisionList.RemoveAll(Function(rev) rev.Range.Start >= rev.Range.End)
+            If TrackRevisions AndAlso newText.Length > 0 Then revisionList.Add(New Revision(Range(start, start + newText.Length)))
         End Sub
     End Class
 
@@ -137,7 +134,7 @@ Namespace Microsoft.Office.Interop.Word
         ''' <summary>The revisions that overlap this range.</summary>
         Public ReadOnly Property Revisions As IEnumerable(Of Revision)
             Get
-                Return Document.Revisions.Where(Function(rev) rev.Start < [End] AndAlso rev.End > Start).ToList()
+                Return Document.Revisions.Where(Function(rev) rev.Range.Start < [End] AndAlso rev.Range.End > Start).ToList()
             End Get
         End Property
 
@@ -231,19 +228,14 @@ Namespace Microsoft.Office.Interop.Word
     End Class
 
     Public Class Revision
-        Friend Sub New(start As Integer, [end] As Integer)
-            Me.Start = start
-            Me.End = [end]
+        ''' <summary>The revision's text: a live range, which moves with every edit like any other.</summary>
+        Friend ReadOnly Range As Range
+
+        Friend Sub New(range As Range)
+            Me.Range = range
         End Sub
 
         Public ReadOnly Property Type As WdRevisionType = WdRevisionType.wdRevisionInsert
-        Friend Property Start As Integer
-        Friend Property [End] As Integer
-
-        Friend Sub Shift(editStart As Integer, length As Integer, delta As Integer)
-            Start = MovePosition(Start, editStart, length, delta)
-            [End] = MovePosition([End], editStart, length, delta)
-        End Sub
     End Class
 
 End Namespace
