@@ -28,6 +28,9 @@ Public Class ConversionTests
         Dim cyrillic = Open("Џин и Љубић", "Џин и Љубић")
         AddIn.AutoTranslate()
         Assert.Equal("Džin i Ljubić", cyrillic.Content.Text)
+        Dim lateLatinLetterOnly = Open("Đak", "Đak")
+        Assert.Null(AnswerMessage(AddressOf AddIn.AutoTranslate))
+        Assert.Equal("Ђaк", lateLatinLetterOnly.Content.Text) ' a has no listed counterpart and stays Latin
     End Sub
 
     <Fact>

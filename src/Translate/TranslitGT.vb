@@ -194,13 +194,15 @@ Public NotInheritable Class TranslitGT
                         ' Only one direction runs per call. Letters of the other script in the
                         ' selection stay as they are.
                         Exit Sub
-                    ElseIf selRange.Find.Execute(FindText:=sbChars.GetValue(i), MatchCase:=False, Forward:=True) = True Then
+                    ElseIf i < sbChars.Count AndAlso selRange.Find.Execute(FindText:=sbChars.GetValue(i), MatchCase:=False, Forward:=True) = True Then
                         selCharacters.Select()
                         'keyboard translit script procedure
                         Call transToLat()
                         Exit Sub
                     End If
                 Next
+                ' No letter of either list is in the selection.
+                MsgBox("Selection Error! Please use one of built-in buttons for explicit translation!", MsgBoxStyle.OkOnly)
             Catch ex As Exception
                 MsgBox("Selection Error! Please use one of built-in buttons for explicit translation!", MsgBoxStyle.OkOnly)
             End Try

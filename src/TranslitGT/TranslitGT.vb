@@ -68,10 +68,9 @@ Public NotInheritable Class TranslitGT
         If selectRange.Characters.Count > 1 Then ' Check if there is more than one character in selection
 
             Try
-                ' The Latin array has 46 entries and the Cyrillic one has 36. Once i reaches 36,
-                ' any index whose Latin entry is not found makes GetValue on the Cyrillic array
-                ' throw. The Catch message is therefore also what the user sees when the selection
-                ' holds no listed letter.
+                ' The Latin array has 46 entries and the Cyrillic one has 36, so from i = 36 on only
+                ' the Latin entry is tried. A loop that ends without a match means the selection
+                ' holds no listed letter, and the message after it tells the user so.
                 For i = 0 To ToTranslateCollectieLat.Count - 1 ' Location will begne with characters offered in arry above
 
                     ' The positional arguments are FindText, MatchCase = False and Forward = True,
@@ -88,7 +87,7 @@ Public NotInheritable Class TranslitGT
                         ' has to stop here. Further searches would only look inside that match.
                         Exit For
 
-                    ElseIf selectRange.Find.Execute(ToTranslateCollectieCir.GetValue(i), False, , , , , True) Then
+                    ElseIf i < ToTranslateCollectieCir.Count AndAlso selectRange.Find.Execute(ToTranslateCollectieCir.GetValue(i), False, , , , , True) Then
 
                         AutoTranslateSelection.Select() ' Callng translation
                         transToLat() ' Translathing to Latin
@@ -96,6 +95,7 @@ Public NotInheritable Class TranslitGT
                     End If
 
                 Next
+                If i = ToTranslateCollectieLat.Count Then MsgBox("Selection Error! Please use one of built-in buttons for explicit translation!")
             Catch ex As Exception
                 MsgBox("Selection Error! Please use one of built-in buttons for explicit translation!")
             End Try
@@ -318,9 +318,9 @@ Public NotInheritable Class TranslitGT
 
             SelectionFind.Execute(findText:="Љ", MatchCase:=True, ReplaceWith:="Lj", Replace:=Word.WdReplace.wdReplaceAll)
             progbarupdate()
-            SelectionFind.Execute(findText:="љ", MatchCase:=True, ReplaceWith:="lј", Replace:=Word.WdReplace.wdReplaceAll)
+            SelectionFind.Execute(findText:="љ", MatchCase:=True, ReplaceWith:="lj", Replace:=Word.WdReplace.wdReplaceAll)
             progbarupdate()
-            SelectionFind.Execute(findText:="Њ", MatchCase:=True, ReplaceWith:="Nј", Replace:=Word.WdReplace.wdReplaceAll)
+            SelectionFind.Execute(findText:="Њ", MatchCase:=True, ReplaceWith:="Nj", Replace:=Word.WdReplace.wdReplaceAll)
             progbarupdate()
             SelectionFind.Execute(findText:="њ", MatchCase:=True, ReplaceWith:="nj", Replace:=Word.WdReplace.wdReplaceAll)
             progbarupdate()
