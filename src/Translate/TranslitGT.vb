@@ -394,13 +394,14 @@ Public NotInheritable Class TranslitGT
                 Call progbarupdate()
                 '----------------------------------------------reverse-----------------------------------------
                 .Execute(FindText:="лј", Replace:=Word.WdReplace.wdReplaceAll, ReplaceWith:="љ", _
-                        MatchCase:=False)
+                        MatchCase:=True)
                 Call progbarupdate()
                 .Execute(FindText:="Нј", Replace:=Word.WdReplace.wdReplaceAll, ReplaceWith:="Њ", _
-                    MatchCase:=False)
+                    MatchCase:=True)
                 Call progbarupdate()
                 '--------------------------------------------------------------------------------------------------------
                 Globals.TranslitGT.Application.ScreenUpdating = True
+                Globals.TranslitGT.Application.StatusBar = ""
                 ' Resets the formatting criteria on the Find and its Replacement, so formatting
                 ' set on them does not carry into a later search on this Find object.
                 .ClearFormatting()
@@ -597,6 +598,7 @@ Public NotInheritable Class TranslitGT
                     MatchCase:=True)
                 Call progbarupdate()
                 Globals.TranslitGT.Application.ScreenUpdating = True
+                Globals.TranslitGT.Application.StatusBar = ""
                 .ClearFormatting()
                 .Replacement.ClearFormatting()
                 ' Empties the document's whole undo list. The conversion cannot be undone, and
@@ -619,7 +621,7 @@ Public NotInheritable Class TranslitGT
     ''' past it.
     ''' </summary>
     Private Sub progbarupdate()
-        ' The status-bar text is set again on every pass. Nothing shown here clears it afterwards.
+        ' The status-bar text is set again on every pass; each conversion clears it after its last pass.
         Globals.TranslitGT.Application.StatusBar = "Translate Working ... Please Wait ..."
         prog.Label2.Text = "Trenutno je obrađeno: " & (prog.PBar1.Value.ToString) & "% teksta."
         prog.PBar1.PerformStep()

@@ -257,14 +257,15 @@ Public NotInheritable Class TranslitGT
             progbarupdate()
 
 
-            ' These two passes run after all single letters and ignore case, so capitalised forms
-            ' also match. Each merges the two-letter sequence shown into one letter.
-            SelectionFind.Execute(findText:="лј", ReplaceWith:="љ", MatchCase:=False, Replace:=Word.WdReplace.wdReplaceAll)
+            ' These two passes run after all single letters and match case, as their replacements
+            ' have a fixed case. Each merges the two-letter sequence shown into one letter.
+            SelectionFind.Execute(findText:="лј", ReplaceWith:="љ", MatchCase:=True, Replace:=Word.WdReplace.wdReplaceAll)
             progbarupdate()
-            SelectionFind.Execute(findText:="Нј", ReplaceWith:="Њ", MatchCase:=False, Replace:=Word.WdReplace.wdReplaceAll)
+            SelectionFind.Execute(findText:="Нј", ReplaceWith:="Њ", MatchCase:=True, Replace:=Word.WdReplace.wdReplaceAll)
             progbarupdate()
 
             Globals.TranslitGT.Application.ScreenUpdating = True
+            Globals.TranslitGT.Application.StatusBar = ""
 
             SelectionFind.ClearFormatting()
             SelectionFind.Replacement.ClearFormatting()
@@ -418,6 +419,7 @@ Public NotInheritable Class TranslitGT
             progbarupdate()
 
             Globals.TranslitGT.Application.ScreenUpdating = True
+            Globals.TranslitGT.Application.StatusBar = ""
 
             SelectionFind.ClearFormatting()
             SelectionFind.Replacement.ClearFormatting()
