@@ -155,19 +155,19 @@ Public NotInheritable Class TranslitGT
     Public Sub AutoTranslate()
         ' The selection bounds are copied into a separate Range. Find.Execute on that Range moves
         ' the Range to each match but leaves the Selection where the user put it.
-        Dim selCharacters As Word.Selection = Globals.TranslitGT.Application.Selection
-        Dim firstLetter, sbChars As String()
+        Dim selection As Word.Selection = Globals.TranslitGT.Application.Selection
+        Dim latinLetters, cyrillicLetters As String()
         Dim selRange As Word.Range
         Dim selStart, selEnd As Integer
         selStart = Globals.TranslitGT.Application.Selection.Start
         selEnd = Globals.TranslitGT.Application.Selection.End
         selRange = Globals.TranslitGT.Application.ActiveDocument.Range(selStart, selEnd)
-        firstLetter = New String() {"i", "u", "n", "v", "G", "g", "I", "B", "U", "N", _
+        latinLetters = New String() {"i", "u", "n", "v", "G", "g", "I", "B", "U", "N", _
                     "B", "V", "D", "d", "Ž", "ž", "Z", "z", "L", "l", "m", "R", "r", "S", _
                     "s", "t", "F", "f", "H", "h", "C", "c", "Č", "č", "Š", "š", "Lj", _
                     "lj", "Nj", "nj", "Ć", "ć", "Đ", "đ", "Dž", "dž"}
 
-        sbChars = New String() {"Б", "б", "Г", "г", "Д", "д", "Ж", "ж", "З", "з", "И", "и", "Л", "л", "П", "п", "У", "у", "Ф", "ф", _
+        cyrillicLetters = New String() {"Б", "б", "Г", "г", "Д", "д", "Ж", "ж", "З", "з", "И", "и", "Л", "л", "П", "п", "У", "у", "Ф", "ф", _
                       "Ц", "ц", "Ч", "ч", "Ш", "ш", "Љ", "љ", "Њ", "њ", "Ћ", "ћ", "Ђ", "ђ", "Џ", "џ"}
         ' A collapsed selection still reports one character, so this test rejects both an empty
         ' selection and a single letter.
@@ -181,21 +181,21 @@ Public NotInheritable Class TranslitGT
                 ' in the selection, not from where the letter sits in the text. For the text "иn",
                 ' index 0 fails for both scripts ("i" and "Б") and so does index 1. Index 2 finds
                 ' Latin "n", so transToCir runs.
-                For i As Short = 0 To (firstLetter.Count) - 1 Step 1
+                For i As Short = 0 To (latinLetters.Count) - 1 Step 1
                     ' MatchCase is off, so each entry matches both its upper and lower case forms.
                     ' At each index the Latin letter is tested before the Cyrillic one.
-                    If selRange.Find.Execute(FindText:=firstLetter.GetValue(i), MatchCase:=False, Forward:=True) = True Then
+                    If selRange.Find.Execute(FindText:=latinLetters.GetValue(i), MatchCase:=False, Forward:=True) = True Then
                         ' A successful Find has shrunk selRange to the match. The converters read
                         ' their bounds from the Selection again, so they still cover the whole
                         ' original selection.
-                        selCharacters.Select()
+                        selection.Select()
                         'keyboard translit script procedure
                         Call transToCir()
                         ' Only one direction runs per call. Letters of the other script in the
                         ' selection stay as they are.
                         Exit Sub
-                    ElseIf i < sbChars.Count AndAlso selRange.Find.Execute(FindText:=sbChars.GetValue(i), MatchCase:=False, Forward:=True) = True Then
-                        selCharacters.Select()
+                    ElseIf i < cyrillicLetters.Count AndAlso selRange.Find.Execute(FindText:=cyrillicLetters.GetValue(i), MatchCase:=False, Forward:=True) = True Then
+                        selection.Select()
                         'keyboard translit script procedure
                         Call transToLat()
                         Exit Sub
@@ -213,7 +213,7 @@ Public NotInheritable Class TranslitGT
     ''' per letter.
     ''' </summary>
     Public Sub transToCir()
-        Dim selCharacters As Word.Selection = Globals.TranslitGT.Application.Selection
+        Dim selection As Word.Selection = Globals.TranslitGT.Application.Selection
         Dim myRange As Word.Range
         Dim selStart, selEnd As Integer
         selStart = Globals.TranslitGT.Application.Selection.Start
@@ -222,8 +222,8 @@ Public NotInheritable Class TranslitGT
         With myRange.Find
             ' The count is taken before any replacement. Digraph passes shorten the text (two
             ' letters of "Lj" become one "Љ"), so the label shows the length before conversion.
-            Dim strCharCount As String = selCharacters.Characters.Count.ToString
-            If selCharacters.Characters.Count <= 1 Then
+            Dim strCharCount As String = selection.Characters.Count.ToString
+            If selection.Characters.Count <= 1 Then
                 MsgBox("Selection Error! Please select at least two characters to use Translate!", MsgBoxStyle.OkOnly)
                 Exit Sub
             Else
@@ -410,7 +410,7 @@ Public NotInheritable Class TranslitGT
                 ' neither can any edit made before it.
                 Application.ActiveDocument.UndoClear()
                 prog.Hide()
-                selCharacters = Nothing
+                selection = Nothing
                 ' Resets the running total kept for trackRevisions.
                 replaceCount = 0
 
@@ -423,7 +423,7 @@ Public NotInheritable Class TranslitGT
     ''' per letter.
     ''' </summary>
     Public Sub transToLat()
-        Dim selCharacters As Word.Selection = Globals.TranslitGT.Application.Selection
+        Dim selection As Word.Selection = Globals.TranslitGT.Application.Selection
         Dim myRange As Word.Range
         Dim selStart, selEnd As Integer
         selStart = Globals.TranslitGT.Application.Selection.Start
@@ -432,8 +432,8 @@ Public NotInheritable Class TranslitGT
         With myRange.Find
             ' The count is taken before replacement. Here the text grows (one "Љ" becomes the two
             ' letters "Lj"), so the label understates the length after conversion.
-            Dim strCharCount As String = selCharacters.Characters.Count.ToString
-            If selCharacters.Characters.Count <= 1 Then
+            Dim strCharCount As String = selection.Characters.Count.ToString
+            If selection.Characters.Count <= 1 Then
                 MsgBox("Selection Error! Please select at least two characters to use Translate!", MsgBoxStyle.OkOnly)
                 Exit Sub
             Else
@@ -604,7 +604,7 @@ Public NotInheritable Class TranslitGT
                 ' Empties the document's whole undo list. The conversion cannot be undone, and
                 ' neither can any edit made before it.
                 Application.ActiveDocument.UndoClear()
-                selCharacters = Nothing
+                selection = Nothing
                 replaceCount = 0
                 ' The window is hidden only after the counter is reset, so it is never left
                 ' visible beside a stale total.
