@@ -230,7 +230,7 @@ Public NotInheritable Class TranslitGT
                 prog.Show()
                 prog.PBar1.Value = 0
                 prog.Label1.Text = "Selektovano je: " & strCharCount & " karaktera."
-                prog.Label2.Text = "Trenutno je obrađeno: " & "0" & "% teksta."
+                prog.Label2.Text = "Trenutno je obrađeno: 0% teksta."
 
 
 
@@ -440,7 +440,7 @@ Public NotInheritable Class TranslitGT
                 prog.Show()
                 prog.PBar1.Value = 0
                 prog.Label1.Text = "Selektovano je: " & strCharCount & " karaktera."
-                prog.Label2.Text = "Trenutno je obrađeno: " & "0" & "% teksta."
+                prog.Label2.Text = "Trenutno je obrađeno: 0% teksta."
 
 
                 ' As in transToCir, no exception is caught. A failing pass leaves screen updating

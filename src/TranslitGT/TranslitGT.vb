@@ -51,17 +51,15 @@ Public NotInheritable Class TranslitGT
         ToTranslateCollectieCir = New String() {"Б", "б", "Г", "г", "Д", "д", "Ж", "ж", "З", "з", "И", "и", "Л", "л", "П", "п", "У", "у", "Ф", "ф", "Ц", "ц", "Ч", "ч", "Ш", "ш", "Љ", "љ", "Њ", "њ", "Ћ", "ћ", "Ђ", "ђ", "Џ", "џ"} ' Setting used translation letters into array
         Dim selectRange As Word.Range 'Declare range
         Dim nStart As Integer, newEnd As Integer 'Declare values for storig values of range
-        Dim rng As Word.Range 'Declare range to be set
         Dim i As Short ' Declare index of letter being located
 
-        ' Start and End are character positions in the active document, and rng covers exactly
-        ' that span.
+        ' Start and End are character positions in the active document, and selectRange covers
+        ' exactly that span.
         nStart = Globals.TranslitGT.Application.Selection.Start 'Setting value for selection start
         newEnd = Globals.TranslitGT.Application.Selection.End 'Setting value for selection end
 
         Dim aDoc As Word.Document = Globals.TranslitGT.Application.ActiveDocument 'Declare active document
-        rng = aDoc.Range(nStart, newEnd)  'Set current seleciton by values defined befor
-        selectRange = rng 'Set range to current selection
+        selectRange = aDoc.Range(nStart, newEnd)  'Set current seleciton by values defined befor
 
         ' A selection of one character or none goes to the message below. The count is taken on a
         ' range built from the selection's start and end positions.
@@ -125,8 +123,7 @@ Public NotInheritable Class TranslitGT
         Dim aDocj As Word.Document = Globals.TranslitGT.Application.ActiveDocument 'Declare active document
         ' Replace-all through this range's Find is limited to the range, so text outside the
         ' selection is never changed.
-        Dim rngj As Word.Range = aDocj.Range(ns, nes)  'Set current seleciton by values defined befor
-        rngf = rngj 'Set range to current selection
+        rngf = aDocj.Range(ns, nes)  'Set current seleciton by values defined befor
 
 
         ' Every pass below reuses this one Find object, so its formatting options are cleared only
@@ -299,8 +296,7 @@ Public NotInheritable Class TranslitGT
         nes = Globals.TranslitGT.Application.Selection.End 'Setting value for selection end
 
         Dim aDocj As Word.Document = Globals.TranslitGT.Application.ActiveDocument 'Declare active document
-        Dim rngj As Word.Range = aDocj.Range(ns, nes)  'Set current seleciton by values defined befor
-        rngf = rngj 'Set range to current selection
+        rngf = aDocj.Range(ns, nes)  'Set current seleciton by values defined befor
 
         Dim SelectionFind As Word.Find = rngf.Find
 
@@ -466,8 +462,7 @@ Public NotInheritable Class TranslitGT
 
         Dim aDoc As Word.Document = Globals.TranslitGT.Application.ActiveDocument 'Declare active document
 
-        Dim rng As Word.Range = aDoc.Range(Globals.TranslitGT.Application.Selection.Start, Globals.TranslitGT.Application.Selection.End)  'Set current seleciton by values defined befor
-        Dim selectRange As Word.Range = rng 'Set range to current selection
+        Dim selectRange As Word.Range = aDoc.Range(Globals.TranslitGT.Application.Selection.Start, Globals.TranslitGT.Application.Selection.End)  'Set current seleciton by values defined befor
 
         Dim rev As Word.Revision, objRevisionType As Word.WdRevisionType
 
